@@ -1,0 +1,50 @@
+Public Class StartTests
+    ' Opens the main form; its Load opens the real Setup dialog, which a timer fills and confirms.
+    Friend Shared Function OpenMain(address As String, port As String, Optional confirm As Boolean = True) As TcpClient
+        Dim timer As New Timer With {.Interval = 10}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms
+                    If TypeOf f Is Setup Then
+                        timer.Stop()
+                        f.Controls("TextAddress").Text = address
+                        f.Controls("TextPortNo").Text = port
+                        CType(f.Controls("ButtonOK"), Button).PerformClick()
+                        If Not confirm Then
+                            s_setupStayedOpen = f.Visible
+                            f.Close()
+                        End If
+                        Exit For
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Dim main As New TcpClient()
+        main.Show()
+        timer.Dispose()
+        Return main
+    End Function
+
+    Private Shared s_setupStayedOpen As Boolean
+
+    <Fact>
+    Public Sub SetupValuesShowInMainWindowAndListHoldsSamples()
+        Using main = OpenMain("localhost", "9123")
+            Assert.Equal("localhost", main.Controls("TextAddress").Text)
+            Assert.Equal("9123", main.Controls("TextPortNo").Text)
+            Dim items = CType(main.Controls("ComboBoxList"), ComboBox).Items.Cast(Of String)().Select(Function(s) IO.Path.GetFileName(s))
+            Assert.Contains("sample_sjis.xml", items)
+            Assert.Contains("sample_ascii.xml", items)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PortThatIsNotANumberIsNotTaken()
+        s_setupStayedOpen = False
+        Using main = OpenMain("localhost", "abc", confirm:=False)
+            Assert.True(s_setupStayedOpen)
+            Assert.Equal("127.0.0.1", main.Controls("TextAddress").Text)
+            Assert.Equal("9000", main.Controls("TextPortNo").Text)
+        End Using
+    End Sub
+End Class
