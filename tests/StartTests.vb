@@ -1,3 +1,4 @@
+<Collection("Forms")>
 Public Class StartTests
     ' Opens the main form; its Load opens the real Setup dialog, which a timer fills and confirms.
     Friend Shared Function OpenMain(address As String, port As String, Optional confirm As Boolean = True) As TcpClient
