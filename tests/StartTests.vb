@@ -33,7 +33,7 @@ Public Class StartTests
         Using main = OpenMain("localhost", "9123")
             Assert.Equal("localhost", main.Controls("TextAddress").Text)
             Assert.Equal("9123", main.Controls("TextPortNo").Text)
-            Dim items = CType(main.Controls("ComboBoxList"), ComboBox).Items.Cast(Of String)().Select(Function(s) IO.Path.GetFileName(s))
+            Dim items = CType(main.Controls("ComboBoxList"), ComboBox).Items.Cast(Of String)().Select(Function(s) Path.GetFileName(s))
             Assert.Contains("sample_sjis.xml", items)
             Assert.Contains("sample_ascii.xml", items)
         End Using
