@@ -1,9 +1,5 @@
 <Collection("Forms")>
 Public Class ConnectionTests
-    Private Shared Sub Click(main As Form, name As String)
-        CType(main.Controls(name), Button).PerformClick()
-    End Sub
-
     Private Shared Function SelectFile(main As Form, fileName As String) As String
         Dim combo = CType(main.Controls("ComboBoxList"), ComboBox)
         combo.SelectedItem = combo.Items.Cast(Of String)().First(Function(s) Path.GetFileName(s) = fileName)
@@ -16,7 +12,7 @@ Public Class ConnectionTests
         listener.Start()
         Try
             Using main = StartTests.OpenMain("127.0.0.1", CType(listener.LocalEndpoint, IPEndPoint).Port.ToString())
-                Click(main, "ButtonConnect")
+                StartTests.Click(main, "ButtonConnect")
                 Assert.True(listener.Pending())
                 Using peer = listener.AcceptTcpClient()
                     peer.ReceiveTimeout = 60000 ' only so that a broken client fails the test instead of hanging it
@@ -49,7 +45,7 @@ Public Class ConnectionTests
         WithPeer(Sub(main, ns)
                      Dim file = SelectFile(main, "sample_sjis.xml")
                      Reply(ns, Chr(2) & "応答 OK" & Chr(3))
-                     Click(main, "ButtonSend")
+                     StartTests.Click(main, "ButtonSend")
                      Dim text = IO.File.ReadAllText(file, Encoding.GetEncoding("Shift_JIS"))
                      Assert.Contains("電文", text)
                      Assert.Equal(Encoding.UTF8.GetBytes(Chr(2) & text & Chr(3)), ReadFrame(ns))
@@ -60,7 +56,7 @@ Public Class ConnectionTests
     <Fact>
     Public Sub DisconnectClosesTheConnection()
         WithPeer(Sub(main, ns)
-                     Click(main, "ButtonDisconnect")
+                     StartTests.Click(main, "ButtonDisconnect")
                      Assert.Equal(0, ns.Read(New Byte(0) {}, 0, 1))
                  End Sub)
     End Sub
@@ -72,8 +68,8 @@ Public Class ConnectionTests
             Try
                 Directory.CreateDirectory(folder)
                 IO.File.WriteAllText(Path.Combine(folder, "added.xml"), "<message/>")
-                Click(main, "ButtonLoad")
-                Dim items = CType(main.Controls("ComboBoxList"), ComboBox).Items.Cast(Of String)().Select(Function(s) Path.GetFileName(s)).ToList()
+                StartTests.Click(main, "ButtonLoad")
+                Dim items = StartTests.ListedNames(main)
                 Assert.Contains("added.xml", items)
                 Assert.Contains("sample_sjis.xml", items)
                 Assert.Equal(items.Count, items.Distinct().Count())
@@ -92,18 +88,18 @@ Public Class ConnectionTests
         closed.Stop()
         Using main = StartTests.OpenMain("127.0.0.1", port)
             SelectFile(main, "sample_ascii.xml")
-            Click(main, "ButtonConnect")
-            Click(main, "ButtonSend")
+            StartTests.Click(main, "ButtonConnect")
+            StartTests.Click(main, "ButtonSend")
             Assert.Equal("", main.Controls("TextReceive").Text)
         End Using
         WithPeer(Sub(main, ns)
                      ' Send with no file chosen.
-                     Click(main, "ButtonSend")
+                     StartTests.Click(main, "ButtonSend")
                      Assert.Equal("", main.Controls("TextReceive").Text)
                      ' A reply whose first byte is not STX.
                      SelectFile(main, "sample_ascii.xml")
                      Reply(ns, "X" & Chr(2) & "not shown" & Chr(3))
-                     Click(main, "ButtonSend")
+                     StartTests.Click(main, "ButtonSend")
                      Assert.Equal("", main.Controls("TextReceive").Text)
                  End Sub)
     End Sub

@@ -10,7 +10,7 @@ Public Class StartTests
                         timer.Stop()
                         f.Controls("TextAddress").Text = address
                         f.Controls("TextPortNo").Text = port
-                        CType(f.Controls("ButtonOK"), Button).PerformClick()
+                        Click(f, "ButtonOK")
                         If Not confirm Then
                             s_setupStayedOpen = f.Visible
                             f.Close()
@@ -28,12 +28,20 @@ Public Class StartTests
 
     Private Shared s_setupStayedOpen As Boolean
 
+    Friend Shared Sub Click(form As Form, name As String)
+        CType(form.Controls(name), Button).PerformClick()
+    End Sub
+
+    Friend Shared Function ListedNames(main As Form) As List(Of String)
+        Return CType(main.Controls("ComboBoxList"), ComboBox).Items.Cast(Of String)().Select(Function(s) Path.GetFileName(s)).ToList()
+    End Function
+
     <Fact>
     Public Sub SetupValuesShowInMainWindowAndListHoldsSamples()
         Using main = OpenMain("localhost", "9123")
             Assert.Equal("localhost", main.Controls("TextAddress").Text)
             Assert.Equal("9123", main.Controls("TextPortNo").Text)
-            Dim items = CType(main.Controls("ComboBoxList"), ComboBox).Items.Cast(Of String)().Select(Function(s) Path.GetFileName(s))
+            Dim items = ListedNames(main)
             Assert.Contains("sample_sjis.xml", items)
             Assert.Contains("sample_ascii.xml", items)
         End Using
