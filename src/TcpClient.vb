@@ -19,10 +19,14 @@ Public Class TcpClient
         Me.TextPortNo.Text = m_iPortNo.ToString
         Dim fs() As String
         ' ".\xml" resolves against the working directory.
-        fs = System.IO.Directory.GetFiles(".\xml", "*.xml", System.IO.SearchOption.AllDirectories)
-        For i As Integer = 0 To fs.Length - 1
-            ComboBoxList.Items.Add(fs(i))
-        Next i
+        Try
+            fs = System.IO.Directory.GetFiles(".\xml", "*.xml", System.IO.SearchOption.AllDirectories)
+            For i As Integer = 0 To fs.Length - 1
+                ComboBoxList.Items.Add(fs(i))
+            Next i
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
     End Sub
 
 
@@ -33,14 +37,16 @@ Public Class TcpClient
 
     Private Sub ButtonConnect_Click(sender As Object, e As EventArgs) Handles ButtonConnect.Click
         Try
+            Dim old As System.Net.Sockets.TcpClient = m_tcp
             m_tcp = New System.Net.Sockets.TcpClient(m_strIpAddress, m_iPortNo)
             m_ns = m_tcp.GetStream
+            If old IsNot Nothing Then old.Close()
             ' A Read or Write blocking past 5000 ms throws, and the Catch in each handler ends
             ' that action.
             m_ns.ReadTimeout = 5000
             m_ns.WriteTimeout = 5000
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -56,10 +62,14 @@ Public Class TcpClient
     Private Sub ButtonLoad_Click(sender As Object, e As EventArgs) Handles ButtonLoad.Click
         ComboBoxList.Items.Clear()
         Dim fs() As String
-        fs = System.IO.Directory.GetFiles(".\xml", "*.xml", System.IO.SearchOption.AllDirectories)
-        For i As Integer = 0 To fs.Length - 1
-            ComboBoxList.Items.Add(fs(i))
-        Next i
+        Try
+            fs = System.IO.Directory.GetFiles(".\xml", "*.xml", System.IO.SearchOption.AllDirectories)
+            For i As Integer = 0 To fs.Length - 1
+                ComboBoxList.Items.Add(fs(i))
+            Next i
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+        End Try
     End Sub
 
     Private Sub ButtonSend_Click(sender As Object, e As EventArgs) Handles ButtonSend.Click
@@ -111,8 +121,8 @@ Public Class TcpClient
                     End While
                 End If
             End If
-        Catch
-
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 End Class

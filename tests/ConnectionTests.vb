@@ -80,7 +80,7 @@ Public Class ConnectionTests
     End Sub
 
     <Fact>
-    Public Sub MistakesLeaveTheReceiveBoxAsItWas()
+    Public Sub MistakesAreShownAndLeaveTheReceiveBoxAsItWas()
         ' Connect with nothing listening, then Send.
         Dim closed As New TcpListener(IPAddress.Loopback, 0)
         closed.Start()
@@ -88,13 +88,13 @@ Public Class ConnectionTests
         closed.Stop()
         Using main = StartTests.OpenMain("127.0.0.1", port)
             SelectFile(main, "sample_ascii.xml")
-            StartTests.Click(main, "ButtonConnect")
-            StartTests.Click(main, "ButtonSend")
+            Assert.Equal(1, StartTests.MessagesShown(Sub() StartTests.Click(main, "ButtonConnect")))
+            Assert.Equal(1, StartTests.MessagesShown(Sub() StartTests.Click(main, "ButtonSend")))
             Assert.Equal("", main.Controls("TextReceive").Text)
         End Using
         WithPeer(Sub(main, ns)
                      ' Send with no file chosen.
-                     StartTests.Click(main, "ButtonSend")
+                     Assert.Equal(1, StartTests.MessagesShown(Sub() StartTests.Click(main, "ButtonSend")))
                      Assert.Equal("", main.Controls("TextReceive").Text)
                      ' A reply whose first byte is not STX.
                      SelectFile(main, "sample_ascii.xml")

@@ -32,6 +32,26 @@ Public Class StartTests
         CType(form.Controls(name), Button).PerformClick()
     End Sub
 
+    ' Runs the action, closing each message box that it shows, and returns how many there were.
+    Friend Shared Function MessagesShown(action As Action) As Integer
+        Dim count As Integer = 0
+        Dim timer As New Timer With {.Interval = 10}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms
+                    If f.Modal AndAlso Not TypeOf f Is Setup Then
+                        count += 1
+                        f.Close()
+                        Exit For
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        action()
+        timer.Dispose()
+        Return count
+    End Function
+
     Friend Shared Function ListedNames(main As Form) As List(Of String)
         Return CType(main.Controls("ComboBoxList"), ComboBox).Items.Cast(Of String)().Select(Function(s) Path.GetFileName(s)).ToList()
     End Function
@@ -45,6 +65,25 @@ Public Class StartTests
             Assert.Contains("sample_sjis.xml", items)
             Assert.Contains("sample_ascii.xml", items)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartWithNoXmlFolderShowsAMessageAndAnEmptyList()
+        Dim start = Environment.CurrentDirectory
+        Dim empty = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName()))
+        Environment.CurrentDirectory = empty.FullName
+        Try
+            Dim main As TcpClient = Nothing
+            Dim shown = MessagesShown(Sub() main = OpenMain("localhost", "9123"))
+            Using main
+                Assert.Equal(1, shown)
+                Assert.True(main.Visible)
+                Assert.Empty(ListedNames(main))
+            End Using
+        Finally
+            Environment.CurrentDirectory = start
+            empty.Delete()
+        End Try
     End Sub
 
     <Fact>
