@@ -11,7 +11,7 @@ Public Class TcpClient
 
     Dim m_tcp As System.Net.Sockets.TcpClient
     Dim m_ns As System.Net.Sockets.NetworkStream
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub TcpClient_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim SetupForm As New Setup()
         SetupForm.Owner = Me
         SetupForm.ShowDialog()
